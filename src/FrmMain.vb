@@ -31,7 +31,7 @@ Public Class FrmMain
                 Dim recMsg2 As String
                 recMsg2 = msg.TrimStart(Chr(2))
                 recMsg2 = recMsg2.TrimEnd(Chr(3))
-                HandleRequest(msg, client)
+                HandleRequest(recMsg2, client)
         End Select
     End Sub
 
@@ -89,6 +89,7 @@ Public Class FrmMain
                                                           Dim NewName = client.Name + " - " + client.TabName
                                                           ListBox1.Items(idx) = NewName
                                                           dg.Name = NewName
+                                                          dg.Text = NewName
                                                           client.Name = NewName
                                                       End If
                                                   End If
@@ -185,7 +186,7 @@ Public Class FrmMain
             'sends only to selected client
             For Each item In ListBox1.SelectedItems
                 Dim clName As String = item.ToString
-                clName = clName.Substring(0, clName.LastIndexOf("-") - 1)
+                If Not clients.ContainsValue(clName) Then clName = clName.Substring(0, clName.LastIndexOf("-") - 1)
                 SendSingle(message, clName)
 
                 LogOutClientNames(clName)
@@ -230,6 +231,8 @@ Public Class FrmMain
                         tb.Name = "† " + tb.Name
                         tb.Text = "† " + tb.Text
                     Else
+                        ' Under Mono, removing the tab that holds the focus breaks the tab control.
+                        TabControl1.Focus()
                         TabControl1.TabPages.Remove(tb)
                     End If
 
@@ -292,6 +295,7 @@ Public Class FrmMain
                                                   Dim tabPage As New TabPage
                                                   With tabPage
                                                       .Name = client.Name
+                                                      .Text = client.Name
                                                       .Controls.Add(dgv)
                                                   End With
 
@@ -413,6 +417,8 @@ Public Class FrmMain
         End If
 
         If My.Settings.AppFirstStart = False Then
+            ' Under Mono a centred start position is applied after Load and would move the window.
+            Me.StartPosition = FormStartPosition.Manual
             Me.Left = My.Settings.FrmMainLeft
             Me.Top = My.Settings.FrmMainTop
             Me.Width = My.Settings.FrmMainWidth
@@ -870,6 +876,8 @@ Public Class FrmMain
                 With textBox
                     If searchPosRtf = 0 Then
                         Dim pos As Integer = .Find(searchText)
+                        ' Mono's Find returns the match without selecting it.
+                        If pos >= 0 Then .Select(pos, searchText.Length)
                         searchPosRtf = .SelectionStart
 
                         If pos < 0 Then
@@ -877,6 +885,7 @@ Public Class FrmMain
                         End If
                     Else
                         Dim pos As Integer = .Find(searchText, searchPosRtf + 1, RichTextBoxFinds.None)
+                        If pos >= 0 Then .Select(pos, searchText.Length)
                         searchPosRtf = .SelectionStart
 
                         If pos < 0 Then
@@ -939,7 +948,9 @@ Public Class FrmMain
             Next
 
 
-            For Each t As TabPage In TabControl1.TabPages
+            TabControl1.Focus()
+            ' A copy, since Mono's tab page enumerator skips the page after one removed.
+            For Each t As TabPage In TabControl1.TabPages.Cast(Of TabPage).ToList()
 
                 Select Case t.Text.Substring(0, 1)
                     Case "†"

@@ -106,7 +106,7 @@ Public Class FrmFindInAllTables
                             Dim source As String = CStr(.Rows(i).Cells(2).Value)
                             source = source.ToLower
                             If source.Contains(searchText.ToLower) Then
-                                searchTable.Rows.Add(tab.Name, tab.Text, tab.TabIndex, .Rows(i).Cells(0).Value, .Rows(i).Cells(1).Value, .Rows(i).Cells(2).Value)
+                                searchTable.Rows.Add(tab.Name, tab.Text, myTabControl.TabPages.IndexOf(tab), .Rows(i).Cells(0).Value, .Rows(i).Cells(1).Value, .Rows(i).Cells(2).Value)
                             End If
                         Next
                     End With
