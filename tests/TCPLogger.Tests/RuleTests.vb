@@ -161,6 +161,8 @@ Public Class RuleTests
                 WaitFor(Function() config() IsNot Nothing AndAlso firstStarts.Matches(File.ReadAllText(config())).Cast(Of Match).Count(Function(m) m.Groups(3).Value = "True") = 3, 30)
                 program.Kill()
             End Using
+            ' Every setting is written with its value, the ones still at their default too.
+            Assert.Matches("""Encoding""[^>]*>\s*<value>UTF8<", File.ReadAllText(config()))
             File.WriteAllText(config(), firstStarts.Replace(File.ReadAllText(config()), "$1False"))
         Next
     End Sub
