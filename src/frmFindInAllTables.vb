@@ -72,9 +72,11 @@ Public Class FrmFindInAllTables
         End With
     End Sub
 
-    Private Sub FrmSearchAdvanced_Resize(sender As Object, e As EventArgs) Handles Me.Resize
+    Private Sub FrmSearchAdvanced_Resize(sender As Object, e As EventArgs) Handles Me.Resize, ToolStrip1.Resize
         ' Leaves 200 pixels for the other tool strip items, so a 654-wide strip gives a 454-wide
-        ' text box.
+        ' text box. The minimum size holds that width where the strip's layout sizes the text box
+        ' to its text (Mono).
+        ToolStripTxtFindText.TextBox.MinimumSize = New Size(ToolStrip1.Width - 200, 0)
         ToolStripTxtFindText.Size = New Size(ToolStrip1.Width - 200, ToolStripTxtFindText.Height)
     End Sub
 

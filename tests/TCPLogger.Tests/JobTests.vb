@@ -168,9 +168,17 @@ Public Class JobTests
             c.SendAndWait("L::needle one;;;L::hay;;;L::NEEDLE two;;;")
             c.Show()
             Dim found As List(Of String) = Nothing
+            Dim widths As New List(Of Integer)
             Modal(Sub() Main.FindInAllTablesToolStripMenuItem.PerformClick(),
                   Sub(box)
                       Dim find As FrmFindInAllTables = box
+                      For Each change As Integer In {0, 120}
+                          UI(Sub()
+                                 find.Width += change
+                                 find.ToolStrip1.PerformLayout()
+                                 widths.AddRange({find.ToolStrip1.Width - 200, find.ToolStripTxtFindText.Width})
+                             End Sub)
+                      Next
                       UI(Sub() find.ToolStripTxtFindText.Text = "needle")
                       Press(find, ChrW(13))
                       found = UI(Function() find.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("Message").Value)).ToList())
@@ -178,6 +186,7 @@ Public Class JobTests
                       Press(find, ChrW(27))
                   End Sub)
             Assert.Equal({"needle one", "NEEDLE two"}, found)
+            Assert.Equal({widths(0), widths(0), widths(0) + 120, widths(0) + 120}, widths)
             Assert.Same(c.Tab, UI(Function() Main.TabControl1.SelectedTab))
             Assert.Equal(2, CurrentRow(c.Tab))
             Assert.False(TCP_Logger.My.MySettings.Default.FrmFindInAllTablesFirstStart)
