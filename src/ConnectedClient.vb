@@ -51,6 +51,14 @@ Public Class ConnectedClient
 
     Public Sub Read(ar As IAsyncResult)
         Try
+            cli.GetStream().EndRead(ar)
+            ' The zero-byte read also completes when the peer closes the connection; no data
+            ' waits then.
+            If cli.Available = 0 Then
+                cli.Close()
+                RaiseEvent Disconnected(Me, " - Read")
+                Exit Sub
+            End If
             Dim fulldata As String = ""
             ' A setting matching no Case leaves fulldata empty, and an empty message is still
             ' raised.

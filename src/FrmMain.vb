@@ -85,7 +85,7 @@ Public Class FrmMain
                                                   If client.TabName = "" Then
                                                       client.TabName = GetTextForTabPage(recMsg)
                                                       Dim idx As String = ListBox1.Items.IndexOf(client.Name)
-                                                      If idx > -1 Then
+                                                      If idx > -1 And client.TabName <> "" Then
                                                           Dim NewName = client.Name + " - " + client.TabName
                                                           ListBox1.Items(idx) = NewName
                                                           dg.Name = NewName
@@ -453,12 +453,12 @@ Public Class FrmMain
             Exit Sub
         End If
 
-        My.Settings.FrmMainLeft = Me.Left
-        My.Settings.FrmMainTop = Me.Top
         If Me.WindowState = FormWindowState.Maximized Then
             My.Settings.FrmMainMaximized = True
         Else
             My.Settings.FrmMainMaximized = False
+            My.Settings.FrmMainLeft = Me.Left
+            My.Settings.FrmMainTop = Me.Top
             My.Settings.FrmMainWidth = Me.Width
             My.Settings.FrmMainHeight = Me.Height
         End If
@@ -620,7 +620,7 @@ Public Class FrmMain
     End Sub
 
     Private Sub ShowDataGridSelectLine(sender As Object, e As KeyPressEventArgs)
-        If e.KeyChar = " "c Then
+        If e.KeyChar = " "c AndAlso sender.CurrentCell IsNot Nothing Then
             With sender
                 Dim row As Integer = .CurrentCell.RowIndex
                 .Rows(row).Selected = True
@@ -633,12 +633,12 @@ Public Class FrmMain
         Dim isJsonStart = txt.IndexOf("{")
         Dim isJsonEnd = txt.LastIndexOf("}")
 
-        If isJsonStart < 0 Or isJsonEnd < 0 Then
+        If isJsonStart < 0 Or isJsonEnd < isJsonStart Then
             isJsonStart = txt.IndexOf("[")
             isJsonEnd = txt.LastIndexOf("]")
         End If
 
-        If isJsonStart < 0 Or isJsonEnd < 0 Then
+        If isJsonStart < 0 Or isJsonEnd < isJsonStart Then
             Return txt
         End If
 

@@ -29,14 +29,14 @@ Public Class FrmShowHtml
             My.Settings.Save()
             Exit Sub
         End If
-        My.Settings.FrmShowTextLeft = Me.Left
-        My.Settings.FrmShowTextTop = Me.Top
-        ' While maximized the stored size is left alone, so restoring returns to the last normal
-        ' size.
+        ' While maximized the stored place and size are left alone, so restoring returns to the
+        ' last normal ones.
         If Me.WindowState = FormWindowState.Maximized Then
             My.Settings.FrmShowTextMaximized = True
         Else
             My.Settings.FrmShowTextMaximized = False
+            My.Settings.FrmShowTextLeft = Me.Left
+            My.Settings.FrmShowTextTop = Me.Top
             My.Settings.FrmShowTextWidth = Me.Width
             My.Settings.FrmShowTextHeight = Me.Height
         End If

@@ -14,8 +14,8 @@ Public Class FrmShowText
             Me.Top = My.Settings.FrmShowTextTop
             Me.Width = My.Settings.FrmShowTextWidth
             Me.Height = My.Settings.FrmShowTextHeight
-            ' Width and Height hold the last normal size, so a maximized window still restores to
-            ' that size.
+            ' The bounds hold the last normal place and size, so a maximized window still restores
+            ' to them.
             If My.Settings.FrmShowTextMaximized = True Then
                 Me.WindowState = FormWindowState.Maximized
             Else
@@ -32,12 +32,12 @@ Public Class FrmShowText
             My.Settings.Save()
             Exit Sub
         End If
-        My.Settings.FrmShowTextLeft = Me.Left
-        My.Settings.FrmShowTextTop = Me.Top
         If Me.WindowState = FormWindowState.Maximized Then
             My.Settings.FrmShowTextMaximized = True
         Else
             My.Settings.FrmShowTextMaximized = False
+            My.Settings.FrmShowTextLeft = Me.Left
+            My.Settings.FrmShowTextTop = Me.Top
             My.Settings.FrmShowTextWidth = Me.Width
             My.Settings.FrmShowTextHeight = Me.Height
         End If

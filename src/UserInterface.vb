@@ -90,7 +90,7 @@ Public Class UserInterface
             ' that breaks this raises an error and makes the export return False.
             oSheet.Name = Windows.Forms.Application.ProductName
 
-            Dim ColumnCount As Integer = ExportTable.Columns.Count
+            Dim ColumnCount As Integer = EndColumn - StartColumn + 1
             Dim RowCount As Integer = ExportTable.Rows.Count
             Dim TempColumnIndex As Integer = 0
 
@@ -179,7 +179,7 @@ Public Class UserInterface
             oSheet = oBook.Worksheets(1)
             oSheet.Name = Windows.Forms.Application.ProductName
 
-            Dim ColumnCount As Integer = ExportTable.ColumnCount
+            Dim ColumnCount As Integer = EndColumn - StartColumn + 1
             Dim RowCount As Integer = ExportTable.RowCount
             Dim TempColumnIndex As Integer = 0
 

@@ -57,14 +57,14 @@ Public Class FrmFindInAllTables
                 .Save()
                 Exit Sub
             End If
-            .FrmFindInAllTablesLeft = Left
-            .FrmFindInAllTablesTop = Top
-            ' When maximized, the last normal size is kept so that un-maximizing later restores a
-            ' sensible size.
+            ' When maximized, the last normal place and size are kept so that un-maximizing later
+            ' restores a sensible window.
             If WindowState = FormWindowState.Maximized Then
                 .FrmFindInAllTablesMaximized = True
             Else
                 .FrmFindInAllTablesMaximized = False
+                .FrmFindInAllTablesLeft = Left
+                .FrmFindInAllTablesTop = Top
                 .FrmFindInAllTablesWidth = Width
                 .FrmFindInAllTablesHeight = Height
             End If
@@ -105,7 +105,7 @@ Public Class FrmFindInAllTables
                         For i As Integer = 0 To .RowCount - 1
                             ' Cells 0, 1 and 2 of a log grid hold the index, the time and the
                             ' message; only the message is searched, ignoring case.
-                            Dim source As String = CStr(.Rows(i).Cells(2).Value)
+                            Dim source As String = Convert.ToString(.Rows(i).Cells(2).Value)
                             source = source.ToLower
                             If source.Contains(searchText.ToLower) Then
                                 searchTable.Rows.Add(tab.Name, tab.Text, myTabControl.TabPages.IndexOf(tab), .Rows(i).Cells(0).Value, .Rows(i).Cells(1).Value, .Rows(i).Cells(2).Value)
@@ -208,7 +208,7 @@ Public Class FrmFindInAllTables
 
     Private Sub DataGridView1_KeyPress(sender As Object, e As KeyPressEventArgs) Handles DataGridView1.KeyPress
         ' Space selects the whole row of the current cell.
-        If e.KeyChar = " " Then
+        If e.KeyChar = " " AndAlso DataGridView1.CurrentCell IsNot Nothing Then
             With DataGridView1
                 Dim currRow As Integer = .CurrentCell.RowIndex
                 .Rows(currRow).Selected = True

@@ -1,8 +1,9 @@
 ' Stand-in for Microsoft Excel, which this machine does not have. It is compiled into the
 ' program, so CreateObject("Excel.Application") in UserInterface.ExcelExport makes this class
 ' through its ProgId. It holds only the members that UserInterface calls and keeps what it is
-' given; setting Visible to True shows the workbook by writing each sheet's cells, row by row, as
-' a CSV file named after the sheet in the temporary folder, and prints that file's path.
+' given; a new table names its blank header cells as Excel does. Setting Visible to True shows
+' the workbook by writing each sheet's cells, row by row, as a CSV file named after the sheet in
+' the temporary folder, and prints that file's path.
 Imports System.IO
 Imports System.Runtime.InteropServices
 
@@ -76,7 +77,7 @@ End Class
 
 Public Class ExcelWorksheet
     Private ReadOnly excel As ExcelApplication
-    Private ReadOnly values As New Dictionary(Of Tuple(Of Integer, Integer), Object)
+    Friend ReadOnly Values As New Dictionary(Of Tuple(Of Integer, Integer), Object)
     Friend ReadOnly Formats As New Dictionary(Of Tuple(Of Integer, Integer), String)
     Public Property Name As String
     Public ReadOnly Property ListObjects As New ExcelListObjects
@@ -92,7 +93,7 @@ Public Class ExcelWorksheet
             Return New ExcelRange(excel, Me, row, column, row, column)
         End Get
         Set(value As Object)
-            values(Tuple.Create(row, column)) = value
+            Values(Tuple.Create(row, column)) = value
         End Set
     End Property
 
@@ -107,15 +108,15 @@ Public Class ExcelWorksheet
     End Function
 
     Friend Function WriteCsv() As String
-        Dim lastRow As Integer = values.Keys.Select(Function(k) k.Item1).DefaultIfEmpty(0).Max()
-        Dim lastColumn As Integer = values.Keys.Select(Function(k) k.Item2).DefaultIfEmpty(0).Max()
+        Dim lastRow As Integer = Values.Keys.Select(Function(k) k.Item1).DefaultIfEmpty(0).Max()
+        Dim lastColumn As Integer = Values.Keys.Select(Function(k) k.Item2).DefaultIfEmpty(0).Max()
         Dim file As String = Path.Combine(Path.GetTempPath(), Name & ".csv")
         Using writer As New StreamWriter(file, False, Text.Encoding.UTF8)
             For row As Integer = 1 To lastRow
                 Dim fields As New List(Of String)
                 For column As Integer = 1 To lastColumn
                     Dim value As Object = Nothing
-                    values.TryGetValue(Tuple.Create(row, column), value)
+                    Values.TryGetValue(Tuple.Create(row, column), value)
                     Dim field As String = If(value Is Nothing, "", value.ToString())
                     If field.IndexOfAny({","c, """"c, ControlChars.Cr, ControlChars.Lf}) >= 0 Then
                         field = """" & field.Replace("""", """""") & """"
@@ -159,6 +160,13 @@ Public Class ExcelRange
     Public Sub [Select]()
         excel.ActiveWindow.ActiveCell = New ExcelRange(excel, sheet, Row, Column, Row, Column)
     End Sub
+
+    ' Excel names each blank header cell of a new table "Column" and its place in the table.
+    Friend Sub NameBlankHeaders()
+        For c As Integer = Column To LastColumn
+            If Not sheet.Values.ContainsKey(Tuple.Create(Row, c)) Then sheet.Cells(Row, c) = "Column" & (c - Column + 1)
+        Next
+    End Sub
 End Class
 
 Public Class ExcelListObjects
@@ -166,6 +174,7 @@ Public Class ExcelListObjects
 
     Public Function Add(sourceType As Object, source As ExcelRange, Optional linkSource As Object = Nothing, Optional hasHeaders As Object = Nothing) As ExcelListObject
         Dim table As New ExcelListObject With {.Range = source, .HasHeaders = hasHeaders}
+        If hasHeaders = 1 Then source.NameBlankHeaders()
         items.Add(table)
         Return table
     End Function

@@ -52,7 +52,13 @@ Public Class JobTests
     <Fact>
     Public Sub J05_DisconnectedClientIsLoggedAndRemoved()
         Dim c As New Peer
-        c.Dispose()
+        ' The client's own read reports the close, without the timer that finds dead peers.
+        UI(Sub() Main.TimerCheckConnections.Enabled = False)
+        Try
+            c.Dispose()
+        Finally
+            UI(Sub() Main.TimerCheckConnections.Enabled = True)
+        End Try
         Assert.Contains("Client disconnected: " & c.Name & " - Read", Log())
         Assert.Equal(Color.Gray, ColorOf("Client disconnected: " & c.Name))
         Assert.DoesNotContain(c.Name, Entries())

@@ -119,6 +119,13 @@ Public Class RuleTests
         Assert.Equal({"A,B,C", "a1,,c1"}, Csv())
         Assert.True(export.ExcelExport(table, 1, 2))
         Assert.Equal({"B,C", ",c1"}, Csv())
+        Dim grid As New DataGridView With {.AllowUserToAddRows = False}
+        For Each name As String In {"A", "B", "C"}
+            grid.Columns.Add(name, name)
+        Next
+        grid.Rows.Add("a1", Nothing, "c1")
+        Assert.True(export.ExcelExport(grid, 1, 2))
+        Assert.Equal({"B,C", ",c1"}, Csv())
         table.Rows.Clear()
         Assert.True(export.ExcelExport(table))
         Assert.Equal({"A,B,C"}, Csv())
