@@ -1,7 +1,7 @@
 ' Stand-in for Microsoft Excel, which this machine does not have. It is compiled into the
 ' program, so CreateObject("Excel.Application") in UserInterface.ExcelExport makes this class
-' through its ProgId. It holds only the members that UserInterface calls and keeps what it is
-' given; a new table names its blank header cells as Excel does. Setting Visible to True shows
+' through its ProgId. It holds only the members that UserInterface calls and keeps the cell
+' values it is given; a new table names its blank header cells as Excel does. Setting Visible to True shows
 ' the workbook by writing each sheet's cells, row by row, as a CSV file named after the sheet in
 ' the temporary folder, and prints that file's path.
 Imports System.IO
@@ -78,7 +78,6 @@ End Class
 Public Class ExcelWorksheet
     Private ReadOnly excel As ExcelApplication
     Friend ReadOnly Values As New Dictionary(Of Tuple(Of Integer, Integer), Object)
-    Friend ReadOnly Formats As New Dictionary(Of Tuple(Of Integer, Integer), String)
     Public Property Name As String
     Public ReadOnly Property ListObjects As New ExcelListObjects
     Public ReadOnly Property Columns As New ExcelColumns
@@ -147,13 +146,9 @@ Public Class ExcelRange
         LastColumn = toColumn
     End Sub
 
+    ' A CSV file has no number formats to show.
     Public WriteOnly Property NumberFormat As String
         Set(value As String)
-            For r As Integer = Row To LastRow
-                For c As Integer = Column To LastColumn
-                    sheet.Formats(Tuple.Create(r, c)) = value
-                Next
-            Next
         End Set
     End Property
 
@@ -173,7 +168,7 @@ Public Class ExcelListObjects
     Private ReadOnly items As New List(Of ExcelListObject)
 
     Public Function Add(sourceType As Object, source As ExcelRange, Optional linkSource As Object = Nothing, Optional hasHeaders As Object = Nothing) As ExcelListObject
-        Dim table As New ExcelListObject With {.Range = source, .HasHeaders = hasHeaders}
+        Dim table As New ExcelListObject
         If hasHeaders = 1 Then source.NameBlankHeaders()
         items.Add(table)
         Return table
@@ -189,8 +184,6 @@ End Class
 Public Class ExcelListObject
     Public Property Name As String
     Public Property TableStyle As String
-    Friend Range As ExcelRange
-    Friend HasHeaders As Object
 End Class
 
 Public Class ExcelColumns
