@@ -35,7 +35,7 @@ Public Class ConnectedClient
         Dim Randomstring As String = String.Empty
         For i As Integer = 0 To 7
             ' The upper bound of Next is exclusive, so character codes 65 to 88 are drawn.
-            Randomstring &= Chr(random.[Next](65, 89))
+            Randomstring &= Chr(random.Next(65, 89))
         Next
 
         ' The text is cut at the last colon to drop the port; IPv6 addresses contain colons of

@@ -18,7 +18,7 @@ Public Class FrmMain
     Dim lastSearchText As String
 
     Public Sub EnableDoubleBuffered(ByVal dgv As DataGridView)
-        Dim dgvType As Type = dgv.[GetType]()
+        Dim dgvType As Type = dgv.GetType()
         Dim pi As PropertyInfo = dgvType.GetProperty("DoubleBuffered", BindingFlags.Instance Or BindingFlags.NonPublic)
         pi.SetValue(dgv, True, Nothing)
     End Sub

@@ -117,7 +117,6 @@ Public Class UserInterface
             ' every member name must match a built-in Excel table style name exactly.
             If ExportTableStyle.ToString <> "" And ExportTableStyle.ToString <> "TableStyleNone" Then
                 Dim ListRowSource As Integer = 1
-                Dim ListColumnSource As Integer = 2
 
                 ' The first argument 1 is xlSrcRange and the fourth argument 1 is xlYes, so row 1
                 ' becomes the table header. Rows 1 to RowCount + 1 cover the header plus every
@@ -193,20 +192,19 @@ Public Class UserInterface
                 For j As Integer = StartColumn To EndColumn
                     TempColumnIndex += 1
                     If ExportTable.Columns(j).ValueType = System.Type.GetType("System.String") Then
-                        oSheet.Cells(i + 2, TempColumnIndex) = (ExportTable.Rows(i)).Cells(j).Value
+                        oSheet.Cells(i + 2, TempColumnIndex) = ExportTable.Rows(i).Cells(j).Value
                         ' "00000" pads numbers to five digits; for example, 42 displays as 00042.
                         oSheet.Cells(i + 2, TempColumnIndex).NumberFormat = "00000"
                     End If
 
                     ' The raw cell value is written, so numbers stay numeric in Excel, unlike the
                     ' DataTable overload.
-                    oSheet.Cells(i + 2, TempColumnIndex) = (ExportTable.Rows(i)).Cells(j).Value
+                    oSheet.Cells(i + 2, TempColumnIndex) = ExportTable.Rows(i).Cells(j).Value
                 Next
             Next
 
             If ExportTableStyle.ToString <> "" And ExportTableStyle.ToString <> "TableStyleNone" Then
                 Dim ListRowSource As Integer = 1
-                Dim ListColumnSource As Integer = 2
                 oSheet.ListObjects.Add(ListRowSource, oExcel.Range(oExcel.Cells(1, 1), oExcel.Cells(RowCount + 1, ColumnCount)), , 1).Name = _
                    "Tabelle2"
                 oSheet.ListObjects("Tabelle2").TableStyle = ExportTableStyle.ToString

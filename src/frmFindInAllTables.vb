@@ -20,7 +20,7 @@ Public Class FrmFindInAllTables
         'or use reflection to set it to true.
         'If we place this code in the form class, it will enable flicker-reducing, 
         'double-buffering on all datagridviews on the form.
-        Dim dgvType As Type = dgv.[GetType]()
+        Dim dgvType As Type = dgv.GetType()
         ' NonPublic is required since DoubleBuffered is protected, and Instance since it is not
         ' shared.
         Dim pi As PropertyInfo = dgvType.GetProperty("DoubleBuffered", BindingFlags.Instance Or BindingFlags.NonPublic)
