@@ -27,7 +27,7 @@ Public Class FrmFindInAllTables
         pi.SetValue(dgv, True, Nothing)
     End Sub
 
-    Private Sub FrmSearchAdvanced_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub FrmFindInAllTables_Load(sender As Object, e As EventArgs) Handles Me.Load
         LoadOptions()
         EnableDoubleBuffered(DataGridView1)
     End Sub
@@ -72,7 +72,7 @@ Public Class FrmFindInAllTables
         End With
     End Sub
 
-    Private Sub FrmSearchAdvanced_Resize(sender As Object, e As EventArgs) Handles Me.Resize, ToolStrip1.Resize
+    Private Sub FrmFindInAllTables_Resize(sender As Object, e As EventArgs) Handles Me.Resize, ToolStrip1.Resize
         ' Leaves 200 pixels for the other tool strip items, so a 654-wide strip gives a 454-wide
         ' text box. The minimum size holds that width where the strip's layout sizes the text box
         ' to its text (Mono).
@@ -80,7 +80,7 @@ Public Class FrmFindInAllTables
         ToolStripTxtFindText.Size = New Size(ToolStrip1.Width - 200, ToolStripTxtFindText.Height)
     End Sub
 
-    Private Sub FrmSearchAdvanced_Shown(sender As Object, e As EventArgs) Handles Me.Shown
+    Private Sub FrmFindInAllTables_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         ToolStripTxtFindText.Focus()
     End Sub
 
@@ -124,8 +124,7 @@ Public Class FrmFindInAllTables
         If ToolStripTxtFindText.Text = "" Then Exit Sub
         ToolStripBtnStart.Enabled = False
         ToolStripTxtFindText.Enabled = False
-        Dim result As New DataTable
-        result = SearchInAllTables(ToolStripTxtFindText.Text)
+        Dim result As DataTable = SearchInAllTables(ToolStripTxtFindText.Text)
 
         With DataGridView1
             .DataSource = result
@@ -180,10 +179,10 @@ Public Class FrmFindInAllTables
     ''' </summary>
     Private Sub FrmFindInAllTables_KeyPress(sender As Object, e As KeyPressEventArgs) Handles Me.KeyPress
         Select Case e.KeyChar
-            Case Microsoft.VisualBasic.ChrW(Keys.Enter)
+            Case ChrW(Keys.Enter)
                 ToolStripBtnStart.PerformClick()
                 e.Handled = True
-            Case Microsoft.VisualBasic.ChrW(Keys.Escape)
+            Case ChrW(Keys.Escape)
                 Me.Close()
                 e.Handled = True
         End Select
