@@ -84,7 +84,7 @@ Public Class FrmMain
                                                   'Rename tab page and listbox entry
                                                   If client.TabName = "" Then
                                                       client.TabName = GetTextForTabPage(recMsg)
-                                                      Dim idx As String = ListBox1.Items.IndexOf(client.Name)
+                                                      Dim idx As Integer = ListBox1.Items.IndexOf(client.Name)
                                                       If idx > -1 And client.TabName <> "" Then
                                                           Dim NewName = client.Name + " - " + client.TabName
                                                           ListBox1.Items(idx) = NewName
@@ -94,7 +94,6 @@ Public Class FrmMain
                                                       End If
                                                   End If
 
-                                                  dgTable = New DataTable
                                                   For Each cntrl As Control In dg.Controls
                                                       If TypeOf (cntrl) Is DataGridView Then
                                                           Dim dgt As DataGridView = cntrl
@@ -135,10 +134,9 @@ Public Class FrmMain
 
     Private Function GetTextForTabPage(ByVal msg As String) As String
         If My.Settings.UseVposSeparation = True Then
-            Dim msg2 = msg
-            Dim iPosSymbIn = msg2.IndexOf("::")
+            Dim iPosSymbIn = msg.IndexOf("::")
             If iPosSymbIn > 0 Then
-                Return msg2.Substring(0, iPosSymbIn)
+                Return msg.Substring(0, iPosSymbIn)
             End If
         Else
             Return msg
@@ -213,7 +211,7 @@ Public Class FrmMain
             ListBox1.Invoke(New Action(
                 Sub()
                     If KeepDisconnectedClientsToolStripMenuItem.Checked Then
-                        Dim idx As String = ListBox1.Items.IndexOf(client.Name)
+                        Dim idx As Integer = ListBox1.Items.IndexOf(client.Name)
                         If idx > -1 Then
                             Dim NewName As String = "† " & ListBox1.Items(idx)
                             ListBox1.Items(idx) = NewName
@@ -382,7 +380,7 @@ Public Class FrmMain
         Next
 
         'Delete usersettings
-        Dim args() As String = Environment.GetCommandLineArgs().ToArray()
+        Dim args() As String = Environment.GetCommandLineArgs()
         Dim anzahl As Integer = args.Count() - 1
         If anzahl >= 1 Then
             If args(1).Contains("reset") Then

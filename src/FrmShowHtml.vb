@@ -71,7 +71,7 @@ Public Class FrmShowHtml
     Private Sub WebBrowser1_KeyDown(sender As Object, e As System.Windows.Forms.HtmlElementEventArgs)
 
         ' Check if thePressed Key is Escape
-        If e.KeyPressedCode = 27 Then
+        If e.KeyPressedCode = Keys.Escape Then
             Me.Close()
         End If
     End Sub

@@ -47,7 +47,7 @@ Public Class FrmShowText
     Private Sub FrmShowText_KeyPress(sender As Object, e As KeyPressEventArgs) Handles MyBase.KeyPress
         ' Escape closes the window; this works because KeyPreview lets the form see keys before
         ' the RichTextBox does.
-        If e.KeyChar = Chr(27) Then
+        If e.KeyChar = Chr(Keys.Escape) Then
             Me.Close()
             e.Handled = True
         End If
