@@ -1,9 +1,9 @@
 ' Stand-in for Microsoft Excel, which this machine does not have. It is compiled into the
 ' program, so CreateObject("Excel.Application") in UserInterface.ExcelExport makes this class
 ' through its ProgId. It holds only the members that UserInterface calls and keeps the cell
-' values it is given; a new table names its blank header cells as Excel does. Setting Visible to True shows
-' the workbook by writing each sheet's cells, row by row, as a CSV file named after the sheet in
-' the temporary folder, and prints that file's path.
+' values it is given; a new table names its blank header cells as Excel does. Setting Visible
+' to True shows the workbook by writing each sheet's cells, row by row, as a CSV file named
+' after the sheet in the temporary folder, and prints that file's path.
 Imports System.IO
 Imports System.Runtime.InteropServices
 
