@@ -1,7 +1,7 @@
 Imports System.IO
 Imports System.Net.Sockets
 
-''' <summary>One test for each job of the program, J1 to J23, through its own window.</summary>
+''' <summary>One test for each job of the program, through its own window.</summary>
 <Collection("Program")>
 Public Class JobTests
     Public Sub New()
@@ -9,7 +9,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J01_StartShowsNameAddressAndServerOnline()
+    Public Sub StartShowsNameAddressAndServerOnline()
         Assert.Equal("TCPLogger", UI(Function() Main.Text))
         Dim lan As String = Main.myIpAddresses.LastOrDefault(Function(a) {"192", "172", "10."}.Contains(a.Substring(0, 3)))
         Assert.Equal("Server IP: " & If(lan, "0.0.0.0"), UI(Function() Main.ToolStripStatusLabelServerIP.Text))
@@ -19,7 +19,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J02_ClientGetsEntryTabAndGrid()
+    Public Sub ClientGetsEntryTabAndGrid()
         Using c As New Peer
             c.Show()
             Assert.Matches("^127\.0\.0\.1 - [A-X]{8}$", c.Name)
@@ -30,7 +30,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J03_ReceivedTextIsLoggedWithoutFraming()
+    Public Sub ReceivedTextIsLoggedWithoutFraming()
         Using c As New Peer
             c.SendAndWait(ChrW(2) & "grüße;;;" & ChrW(3), "grüße;;;")
             Assert.DoesNotContain(CStr(ChrW(2)), Log())
@@ -39,7 +39,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J04_VposSegmentsBecomeRowsAndNameTheTab()
+    Public Sub VposSegmentsBecomeRowsAndNameTheTab()
         SetOption(Main.UseVPOSSeparationToolStripMenuItem, True)
         Using c As New Peer
             c.SendAndWait("Loader::one4;;;Loader::two4;;;")
@@ -50,7 +50,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J05_DisconnectedClientIsLoggedAndRemoved()
+    Public Sub DisconnectedClientIsLoggedAndRemoved()
         Dim c As New Peer
         ' The client's own read reports the close, without the timer that finds dead peers.
         UI(Sub() Main.TimerCheckConnections.Enabled = False)
@@ -66,7 +66,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J06_StopAndStartServer()
+    Public Sub StopAndStartServer()
         Dim c As New Peer
         UI(Sub() Main.ToolStripBtnStop.PerformClick())
         Assert.Equal("Offline", UI(Function() Main.ToolStripStatusLabelStatus.Text))
@@ -90,7 +90,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J07_CopyPutsTheLogOnTheClipboard()
+    Public Sub CopyPutsTheLogOnTheClipboard()
         Using New Peer
         End Using
         UI(Sub() Main.ToolStripBtnCopy.PerformClick())
@@ -98,7 +98,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J08_DeleteCurrentTabAndDeleteLogging()
+    Public Sub DeleteCurrentTabAndDeleteLogging()
         SetOption(Main.UseVPOSSeparationToolStripMenuItem, True)
         Using c As New Peer
             c.SendAndWait("Loader::d1;;;")
@@ -116,7 +116,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J09_RemoveAllDisconnectedClients()
+    Public Sub RemoveAllDisconnectedClients()
         SetOption(Main.KeepDisconnectedClientsToolStripMenuItem, True)
         Using live As New Peer
             Dim dead As New Peer
@@ -130,14 +130,14 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J10_ResizeCentresTheWindow()
+    Public Sub ResizeCentresTheWindow()
         UI(Sub() Main.ToolStripBtnResize.PerformClick())
         Dim area As Rectangle = Screen.PrimaryScreen.WorkingArea
         Assert.Equal(New Rectangle(CInt(area.Width / 2 - 450), CInt(area.Height / 2 - 275), 900, 550), UI(Function() Main.Bounds))
     End Sub
 
     <Fact>
-    Public Sub J11_ChangeFontSwitchesFontAndWidths()
+    Public Sub ChangeFontSwitchesFontAndWidths()
         Using c As New Peer
             c.Show()
             For i As Integer = 1 To 2
@@ -151,7 +151,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J12_FindAndFindNextWrapAround()
+    Public Sub FindAndFindNextWrapAround()
         SetOption(Main.UseVPOSSeparationToolStripMenuItem, True)
         Using c As New Peer
             c.SendAndWait("L::alpha;;;L::beta;;;L::alphabet;;;")
@@ -167,7 +167,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J13_FindInAllTablesSelectsTheRow()
+    Public Sub FindInAllTablesSelectsTheRow()
         SetOption(Main.UseVPOSSeparationToolStripMenuItem, True)
         TCP_Logger.My.MySettings.Default.FrmFindInAllTablesFirstStart = True
         Using c As New Peer
@@ -200,7 +200,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J14_ExcelExportOfGridAndSearchResults()
+    Public Sub ExcelExportOfGridAndSearchResults()
         SetOption(Main.UseVPOSSeparationToolStripMenuItem, True)
         Using c As New Peer
             c.SendAndWait("Loader::one14;;;Loader::two14;;;")
@@ -228,7 +228,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J15_CalculatorStartsTheStandIn()
+    Public Sub CalculatorStartsTheStandIn()
         Process.Start("pkill", "-x xcalc").WaitForExit()
         UI(Sub() Main.CalculatorToolStripMenuItem.PerformClick())
         WaitFor(Function()
@@ -240,7 +240,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J16_DecodeJsonStringWindow()
+    Public Sub DecodeJsonStringWindow()
         UI(Sub() Clipboard.SetText("id {""a"":1} end"))
         Dim shown As String = Nothing, decoded As String = Nothing, cleared As String = Nothing
         Modal(Sub() Main.DecodeJSONStringToolStripMenuItem.PerformClick(),
@@ -260,7 +260,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J17_DetailViewOfACell()
+    Public Sub DetailViewOfACell()
         SetOption(Main.UseVPOSSeparationToolStripMenuItem, True)
         TCP_Logger.My.MySettings.Default.FrmShowTextFirstStart = True
         Using c As New Peer
@@ -285,7 +285,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J18_OptionsAndBoundsAreKeptForTheNextStart()
+    Public Sub OptionsAndBoundsAreKeptForTheNextStart()
         SetOption(Main.ShowDetailsInHtmlViewToolStripMenuItem, True)
         SetOption(Main.ShowConnectedClientsToolStripMenuItem, False)
         SetOption(Main.KeepDisconnectedClientsToolStripMenuItem, True)
@@ -306,7 +306,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J19_DoubleClickOnAnEntrySelectsItsTab()
+    Public Sub DoubleClickOnAnEntrySelectsItsTab()
         Using a As New Peer, b As New Peer
             UI(Sub()
                    Main.TabControl1.SelectedIndex = 0
@@ -318,7 +318,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J20_LinksOpenOnlyWhenConfirmed()
+    Public Sub LinksOpenOnlyWhenConfirmed()
         Dim marker As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())
         Dim link As String = marker & ".sh"
         File.WriteAllText(link, "#!/bin/sh" & vbLf & "touch " & marker & vbLf)
@@ -330,7 +330,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J21_AboutAddressesAndExit()
+    Public Sub AboutAddressesAndExit()
         Modal(Sub() Main.AboutToolStripMenuItem.PerformClick(), Pressed("OK"))
         Assert.StartsWith("TCPLogger (version: ", LastMessage)
         Modal(Sub() Main.ToolStripStatusLabelServerIP.PerformClick(), Pressed("OK"))
@@ -344,7 +344,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J22_SendToNamedSelectedAndAllOtherClients()
+    Public Sub SendToNamedSelectedAndAllOtherClients()
         Using a As New Peer, b As New Peer
             UI(Sub() Main.SendSingle("grüß", b.Name))
             Assert.Equal("grüß" & vbLf, b.Receive())
@@ -362,7 +362,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J23_TestMenuAddsSampleTabs()
+    Public Sub TestMenuAddsSampleTabs()
         Assert.False(UI(Function() Main.TestToolStripMenuItem.Available))
         UI(Sub()
                Main.TestToolStripMenuItem.Visible = True
